@@ -646,6 +646,9 @@ Public Enum EnumOpenStoreFlags
     OpenStoreFlags_MDB_TEMPORARY = &H20
     OpenStoreFlags_MDB_NO_MAIL = &H80
     OpenStoreFlags_MDB_ONLINE = &H100
+    OpenStoreFlags_EXCHANGE_ONLINE_ARCHIVE_GUID = &H200
+    OpenStoreFlags_SUPPRESS_NOTIFICATIONS = &H400
+    OpenStoreFlags_OPEN_IF_EXISTS = &H800
 End Enum
 
 ''' <summary>
@@ -707,6 +710,179 @@ Public Enum EnumROHAuthenticateMode
     ''' </summary>
     ROHAuthenticate_Basic = 1
     ROHAuthenticate_NTLM = 2
+End Enum
+
+''' <summary>
+''' Default folders of a store, numbered as Outlook's OlDefaultFolders
+''' </summary>
+Public Enum EnumDefaultFolderType
+    FolderType_DeletedItems = 3
+    FolderType_Outbox = 4
+    FolderType_SentItems = 5
+    FolderType_Inbox = 6
+    FolderType_Calendar = 9
+    FolderType_Contacts = 10
+    FolderType_Journal = 11
+    FolderType_Notes = 12
+    FolderType_Tasks = 13
+    FolderType_Drafts = 16
+    FolderType_Junk = 23
+End Enum
+
+''' <summary>
+''' Flags for opening a store from an entry ID (GetSharedMailbox)
+''' </summary>
+Public Enum EnumCreateStoreFlags
+    STQUERY = &H1
+    USEDFLTSTORE = &H2
+    CALLERISOWNER = &H4
+End Enum
+
+''' <summary>
+''' MAPI property value types: the low word of a property tag
+''' </summary>
+Public Enum EnumMAPIPropDataTypes
+    PT_LONG = 3
+    PT_DOUBLE = 5
+    PT_BOOLEAN = 11
+    PT_STRING8 = 30
+    PT_UNICODE = 31
+    PT_SYSTIME = 64
+    PT_BINARY = 258
+End Enum
+
+''' <summary>
+''' Account types, numbered as Outlook's OlAccountType
+''' </summary>
+Public Enum EnumAccountType
+    AccountType_Exchange = 0
+    AccountType_IMAP = 1
+    AccountType_POP3 = 2
+    AccountType_HTTP = 3
+    AccountType_EAS = 4
+    AccountType_Other = 5
+End Enum
+
+''' <summary>
+''' Tab shown first by DisplayAccountList
+''' </summary>
+Public Enum EnumAccountListTab
+    AccountListTab_Email = 0
+    AccountListTab_DataFiles = 1
+End Enum
+
+''' <summary>
+''' Address entry display types (MAPI DT_ values)
+''' </summary>
+Public Enum EnumAddressDisplayType
+    DisplayType_MailUser = 0
+    DisplayType_DistList = 1
+    DisplayType_RemoteMailUser = 6
+End Enum
+
+''' <summary>
+''' Free/busy status of an appointment
+''' </summary>
+Public Enum EnumBusyStatus
+    BusyStatus_Free = 0
+    BusyStatus_Tentative = 1
+    BusyStatus_Busy = 2
+    BusyStatus_OutOfOffice = 3
+End Enum
+
+''' <summary>
+''' Item importance (PR_IMPORTANCE)
+''' </summary>
+Public Enum EnumImportance
+    Importance_Low = 0
+    Importance_Normal = 1
+    Importance_High = 2
+End Enum
+
+''' <summary>
+''' Which stored body a body property is read from
+''' </summary>
+Public Enum EnumBodySource
+    BodySourceFrom_AUTO = 0
+    BodySourceFrom_PLAINTEXT = 1
+    BodySourceFrom_HTML = 2
+    BodySourceFrom_RTF = 3
+End Enum
+
+''' <summary>
+''' Body formats, numbered as Outlook's OlBodyFormat
+''' </summary>
+Public Enum EnumEncodedBodyFormat
+    BodyFormat_Unspecified = 0
+    BodyFormat_PlainText = 1
+    BodyFormat_HTML = 2
+    BodyFormat_RTF = 3
+End Enum
+
+''' <summary>
+''' Download state of an item, numbered as Outlook's OlDownloadState
+''' </summary>
+Public Enum EnumDownloadState
+    DownloadState_HeaderOnly = 0
+    DownloadState_FullItem = 1
+End Enum
+
+''' <summary>
+''' How an attachment holds its data (MAPI ATTACH_ values)
+''' </summary>
+Public Enum EnumAttachmentMethod
+    AttachmentMethod_ByValue = 1
+    AttachmentMethod_ByReference = 2
+    AttachmentMethod_EmbeddedMessage = 5
+    AttachmentMethod_OLE = 6
+End Enum
+
+''' <summary>
+''' Folder kinds (PR_FOLDER_TYPE)
+''' </summary>
+Public Enum EnumFolderKind
+    FolderKind_Root = 0
+    FolderKind_Generic = 1
+    FolderKind_Search = 2
+End Enum
+
+''' <summary>
+''' How MailItem.Delete removes an item
+''' </summary>
+Public Enum EnumDeleteType
+    DeleteType_MoveToDeletedItems = 0
+    DeleteType_SoftDelete = 1
+    DeleteType_HardDelete = 2
+End Enum
+
+''' <summary>
+''' Follow-up flag colours (PR_FLAG_ICON)
+''' </summary>
+Public Enum EnumFlagIcon
+    FlagIcon_None = 0
+    FlagIcon_Purple = 1
+    FlagIcon_Orange = 2
+    FlagIcon_Green = 3
+    FlagIcon_Yellow = 4
+    FlagIcon_Blue = 5
+    FlagIcon_Red = 6
+End Enum
+
+''' <summary>
+''' Follow-up flag status (PR_FLAG_STATUS)
+''' </summary>
+Public Enum EnumFlagStatus
+    FlagStatus_NotFlagged = 0
+    FlagStatus_Complete = 1
+    FlagStatus_Marked = 2
+End Enum
+
+''' <summary>
+''' When unresolved recipients are resolved
+''' </summary>
+Public Enum EnumAutoResolveMode
+    AutoResolve_Disabled = 0
+    AutoResolve_OnSend = 1
 End Enum
 
 ''' <summary>
