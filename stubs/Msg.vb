@@ -64,7 +64,7 @@ Partial Public Class Node
             Dim list = item.Child("Recipients")
             For Each r In message.Recipients
                 Dim recipient = DirectCast(list.Run("Add"), Node)
-                recipient.Bag("Name") = r.DisplayName
+                recipient.Bag("Name") = If(String.IsNullOrEmpty(r.DisplayName), r.Email, r.DisplayName)
                 recipient.Bag("EmailAddress") = r.Email
                 recipient.Bag("RecipientType") = If(r.Type = MsgReader.Outlook.RecipientType.Cc, EnumRecipientType.Recipient_CC,
                                                    If(r.Type = MsgReader.Outlook.RecipientType.Bcc, EnumRecipientType.Recipient_BCC, EnumRecipientType.Recipient_TO))
