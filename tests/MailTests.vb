@@ -6,14 +6,17 @@ Public Class MailTests
     End Function
 
     ''' <summary>alice sends to herself and to bob@elsewhere.org, and it is delivered.</summary>
-    Private Shared Function Received(session As vbMAPI_Session, Optional attachment As String = Nothing) As vbMAPI_MailItem
+    Private Function Received(session As vbMAPI_Session, Optional attachmentText As String = Nothing) As vbMAPI_MailItem
         session.LogOnExchangeMailbox("alice", "example.com")
         Dim mail = session.GetDefaultFolder(EnumDefaultFolderType.FolderType_Drafts).Items.Add()
         mail.Subject = "Status"
         mail.Body.Value = "All well" & vbCrLf & "Alice"
         mail.To_ = "alice@example.com"
         mail.CC = "bob@elsewhere.org"
-        If attachment IsNot Nothing Then mail.Attachments.Add(attachment)
+        If attachmentText IsNot Nothing Then
+            File.WriteAllText(Path.Combine(Folder, "notes.txt"), attachmentText)
+            mail.Attachments.Add(Path.Combine(Folder, "notes.txt"))
+        End If
         session.Options.AutoResolveMode = EnumAutoResolveMode.AutoResolve_OnSend
         mail.Send()
         session.DeliverNow()
@@ -71,10 +74,8 @@ Public Class MailTests
 
     <Fact>
     Public Sub AttachmentsAddSaveAndText()
-        Dim source = Path.Combine(Folder, "notes.txt")
-        File.WriteAllText(source, "attached text")
         Dim session = NewSession()
-        Dim mail = Received(session, source)
+        Dim mail = Received(session, "attached text")
         Dim attachment = mail.Attachments("notes.txt")
         Assert.Equal(13, attachment.Size)
         Assert.Equal("attached text", attachment.DataAsText)
@@ -86,8 +87,8 @@ Public Class MailTests
         blank.DataAsText(True) = "wide"
         Assert.Equal(8, blank.FileSize)
         Assert.Equal("wide", blank.DataAsText(True))
-        Dim link = mail.Attachments.Add(source, EnumAttachmentMethod.AttachmentMethod_ByReference)
-        Assert.Equal(source, link.PathName)
+        Dim link = mail.Attachments.Add(target, EnumAttachmentMethod.AttachmentMethod_ByReference)
+        Assert.Equal(target, link.PathName)
         Assert.Equal(0, link.Size)
         link.Delete()
         Assert.Equal(2, mail.Attachments.Count)
@@ -95,10 +96,8 @@ Public Class MailTests
 
     <Fact>
     Public Sub ReplyReplyAllAndForward()
-        Dim source = Path.Combine(Folder, "a.txt")
-        File.WriteAllText(source, "a")
         Dim session = NewSession()
-        Dim mail = Received(session, source)
+        Dim mail = Received(session, "a")
 
         Dim reply = mail.Reply()
         Assert.Equal("RE: Status", reply.Subject)
