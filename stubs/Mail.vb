@@ -92,9 +92,14 @@ Partial Public Class Node
         Next
     End Sub
 
+    ''' <summary>The mailbox stores open in the session: those whose user has an address.</summary>
+    Private Function MailboxStores() As IEnumerable(Of Node)
+        Return SessionNode().Child("Stores").Elements.Where(Function(s) s.Child("User").Text("Address") <> "")
+    End Function
+
     ''' <summary>The session's address book is the users of its open mailbox stores.</summary>
     Private Function Mailboxes() As IEnumerable(Of Node)
-        Return SessionNode().Child("Stores").Elements.Select(Function(s) s.Child("User")).Where(Function(u) u.Text("Address") <> "")
+        Return MailboxStores().Select(Function(s) s.Child("User"))
     End Function
 
     Private Sub Resolve()
@@ -199,7 +204,7 @@ Partial Public Class Node
                 item.Bag("Sent") = True
                 item.Bag("SentOn") = Now
                 For Each r In item.Child("Recipients").Elements
-                    Dim target = stores.FirstOrDefault(Function(s) s.Child("User").Text("Address") <> "" AndAlso s.Child("User").Text("Address").Equals(r.Text("EmailAddress"), StringComparison.OrdinalIgnoreCase))
+                    Dim target = MailboxStores().FirstOrDefault(Function(s) s.Child("User").Text("Address").Equals(r.Text("EmailAddress"), StringComparison.OrdinalIgnoreCase))
                     If target Is Nothing Then Continue For
                     Dim copy = item.Copy()
                     copy.Bag("UnRead") = True

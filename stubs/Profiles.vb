@@ -137,7 +137,7 @@ Partial Public Class Node
     ''' <summary>One Exchange account for each mailbox store open in the session.</summary>
     Private Function Accounts() As Node
         Dim list = Make(GetType(vbMAPI_Accounts), Me)
-        For Each store In Child("Stores").Elements.Where(Function(s) s.Child("User").Text("Address") <> "")
+        For Each store In MailboxStores()
             Dim account = Make(GetType(vbMAPI_Account), list)
             account.Bag("ID") = list.Elements.Count + 1
             account.Bag("Name") = store.Child("User").Text("Address")

@@ -44,7 +44,7 @@ Partial Public Class Node
             End Select
         ElseIf [Is](GetType(vbMAPI_Store)) Then
             Select Case name
-                Case "get_IPMRootFolder" : result = Child("RootFolder").Child("Folders").Elements(0)
+                Case "get_IPMRootFolder" : result = IPMRoot()
                 Case "GetDefaultFolder" : result = DefaultFolder(args(0))
                 Case "GetDefaultFolderEntryID" : result = DefaultFolder(args(0)).Text("EntryID")
                 Case "GetItemFromID", "GetFolderFromID" : result = Lookup(name, CStr(args(0)), {Me})
@@ -141,8 +141,13 @@ Partial Public Class Node
         Return folder
     End Function
 
+    ''' <summary>The IPM root is the first folder under a store's root folder.</summary>
+    Private Function IPMRoot() As Node
+        Return Child("RootFolder").Child("Folders").Elements(0)
+    End Function
+
     Public Function DefaultFolder(type As Object) As Node
-        Dim folder = Child("RootFolder").Child("Folders").Elements(0).Child("Folders").Elements.FirstOrDefault(
+        Dim folder = IPMRoot().Child("Folders").Elements.FirstOrDefault(
             Function(f) f.Get("FolderType") IsNot Nothing AndAlso CInt(f.Get("FolderType")) = CInt(type))
         If folder Is Nothing Then Throw Fail(NotFound, $"no default folder {type}")
         Return folder
