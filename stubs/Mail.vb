@@ -19,6 +19,7 @@ Partial Public Class Node
         ElseIf [Is](GetType(vbMAPI_Attachment)) Then
             Select Case name
                 Case "SaveAsFile" : IO.File.WriteAllBytes(CStr(args(0)), Data())
+                Case "get_DataAsStream" : result = New MemoryStream(Data(), False)
                 Case "get_DataAsText" : result = TextEncoding(CBool(args(0))).GetString(Data())
                 Case "set_DataAsText" : SetData(TextEncoding(CBool(args(0))).GetBytes(CStr(args(1))))
                 Case Else : Return False
@@ -46,6 +47,9 @@ Partial Public Class Node
                 body.Bag("BodyFormat") = If(name = "get_Body", EnumEncodedBodyFormat.BodyFormat_PlainText, If(name = "get_HTMLBody", EnumEncodedBodyFormat.BodyFormat_HTML, EnumEncodedBodyFormat.BodyFormat_RTF))
                 body.Bag("BodySource") = If(args.Length > 0, args(0), EnumBodySource.BodySourceFrom_AUTO)
                 result = body
+            Case "get_BodyFormat"
+                Dim hit = Array.FindIndex({"HTMLBody", "RTFBody", "Body"}, Function(b) TryCast([Get](b), Node)?.Text("Value") <> "")
+                result = If(hit < 0, EnumEncodedBodyFormat.BodyFormat_Unspecified, {EnumEncodedBodyFormat.BodyFormat_HTML, EnumEncodedBodyFormat.BodyFormat_RTF, EnumEncodedBodyFormat.BodyFormat_PlainText}(hit))
             Case "get_MAPIOBJECT" : result = If([Get]("MAPIOBJECT"), Me)
             Case "Send" : Send()
             Case "AbortSubmit"
@@ -102,9 +106,10 @@ Partial Public Class Node
         Return MailboxStores().Select(Function(s) s.Child("User"))
     End Function
 
+    ''' <summary>Matches a mailbox by its user's name, its address or the part of its address before the @.</summary>
     Private Sub Resolve()
         Dim keys = {Text("Name"), Text("EmailAddress")}.Where(Function(s) s <> "").ToList()
-        Dim user = Mailboxes().FirstOrDefault(Function(u) keys.Any(Function(k) k.Equals(u.Text("Name"), StringComparison.OrdinalIgnoreCase) OrElse k.Equals(u.Text("Address"), StringComparison.OrdinalIgnoreCase)))
+        Dim user = Mailboxes().FirstOrDefault(Function(u) keys.Any(Function(k) {u.Text("Name"), u.Text("Address"), u.Text("Address").Split("@"c)(0)}.Contains(k, StringComparer.OrdinalIgnoreCase)))
         If user IsNot Nothing Then
             Resolved(user.Text("Name"), user.Text("Address"), EnumAddressDisplayType.DisplayType_MailUser)
         ElseIf keys.Any(Function(k) k.Contains("@")) Then
@@ -131,10 +136,12 @@ Partial Public Class Node
 
     ' Attachments
 
+    ''' <summary>An embedded message's Source is a .msg file, read as GetMessageFromMsgFile reads one.</summary>
     Private Function AddAttachment(m As MethodInfo, args As Object(), blank As Boolean) As Node
-        Dim attachment = AddElement(m, args)
         Dim source = CStr(args(0))
         Dim method = If(blank, EnumAttachmentMethod.AttachmentMethod_ByValue, CType(args(1), EnumAttachmentMethod))
+        Dim message = If(method = EnumAttachmentMethod.AttachmentMethod_EmbeddedMessage, DirectCast(Run("GetMessageFromMsgFile", {source}), Node), Nothing)
+        Dim attachment = AddElement(m, args)
         attachment.Bag("Type_") = method
         If method = EnumAttachmentMethod.AttachmentMethod_ByReference Then
             attachment.Bag("PathName") = source
@@ -142,6 +149,11 @@ Partial Public Class Node
         End If
         attachment.Bag("FileName") = Path.GetFileName(source)
         If method = EnumAttachmentMethod.AttachmentMethod_ByValue Then attachment.SetData(If(blank, Array.Empty(Of Byte)(), IO.File.ReadAllBytes(source)))
+        If message IsNot Nothing Then
+            message.DiskPath = Nothing
+            attachment.Adopt("EmbeddedMessage", message)
+            attachment.Bag("Size") = CInt(New FileInfo(source).Length)
+        End If
         If attachment.Text("DisplayName") = "" Then attachment.Bag("DisplayName") = attachment.Text("FileName")
         Return attachment
     End Function

@@ -82,6 +82,7 @@ Public Class MailTests
         Dim target = Path.Combine(Folder, "out.txt")
         attachment.SaveAsFile(target)
         Assert.Equal("attached text", File.ReadAllText(target))
+        Assert.Equal(File.ReadAllText(target), New StreamReader(DirectCast(attachment.DataAsStream, Stream)).ReadToEnd())
 
         Dim blank = mail.Attachments.AddBlank("blank.bin")
         blank.DataAsText(True) = "wide"
@@ -173,6 +174,11 @@ Public Class MailTests
         nobody.Name = "Nobody"
         AssertFails(MapiStub.Node.NotFound, Sub() nobody.Resolve(False))
         Assert.False(nobody.IsResolved)
+        Dim byUserName = mail.Recipients.Add()
+        byUserName.Name = "ALICE"
+        byUserName.Resolve(False)
+        Assert.Equal("alice@example.com", byUserName.EmailAddress)
+        byUserName.Delete()
         session.Options.AutoResolveMode = EnumAutoResolveMode.AutoResolve_OnSend
         AssertFails(MapiStub.Node.NotFound, Sub() mail.Send())
         nobody.Delete()

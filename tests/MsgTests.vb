@@ -32,6 +32,7 @@ Public Class MsgTests
 
         Dim read = session.GetMessageFromMsgFile(msgFile)
         Assert.Equal("Quarterly", read.Subject)
+        Assert.Equal(EnumEncodedBodyFormat.BodyFormat_PlainText, read.BodyFormat)
         Assert.Equal("Numbers attached", read.Body.Value.Trim())
         Assert.Equal("ann@example.com", read.To_)
         Assert.Equal("ben@example.com", read.CC)
@@ -53,9 +54,35 @@ Public Class MsgTests
         Dim msgFile = Path.Combine(Folder, "new.msg")
         Dim mail = session.GetMessageFromMsgFile(msgFile, True)
         Assert.False(File.Exists(msgFile))
+        Assert.Equal(EnumEncodedBodyFormat.BodyFormat_Unspecified, mail.BodyFormat)
         mail.Subject = "Fresh"
+        mail.RTFBody.Value = "{\rtf1 Fresh}"
+        Assert.Equal(EnumEncodedBodyFormat.BodyFormat_RTF, mail.BodyFormat)
+        mail.HTMLBody.Value = "<p>Fresh</p>"
+        Assert.Equal(EnumEncodedBodyFormat.BodyFormat_HTML, mail.BodyFormat)
         mail.Save()
-        Assert.Equal("Fresh", session.GetMessageFromMsgFile(msgFile).Subject)
+        Dim read = session.GetMessageFromMsgFile(msgFile)
+        Assert.Equal("Fresh", read.Subject)
+        Assert.Equal(EnumEncodedBodyFormat.BodyFormat_HTML, read.BodyFormat)
+    End Sub
+
+    <Fact>
+    Public Sub EmbeddedMessageStaysWithItsItem()
+        Dim session = NewSession()
+        Dim msgFile = Path.Combine(Folder, "inner.msg")
+        Draft(session).SaveAs(msgFile)
+        Dim outer = session.GetDefaultFolder(EnumDefaultFolderType.FolderType_Drafts).Items.Add()
+        outer.Subject = "Outer"
+        AssertFails(MapiStub.Node.NotFound, Function() outer.Attachments.Add(Path.Combine(Folder, "none.msg"), EnumAttachmentMethod.AttachmentMethod_EmbeddedMessage))
+        outer.Attachments.Add(msgFile, EnumAttachmentMethod.AttachmentMethod_EmbeddedMessage)
+        outer.Save()
+
+        Dim again = NewSession()
+        again.LogOnPSTStore(Path.Combine(Folder, "m.pst"))
+        Dim attached = again.GetDefaultFolder(EnumDefaultFolderType.FolderType_Drafts).Items("Outer").Attachments(1).EmbeddedMessage
+        Assert.Equal("Quarterly", attached.Subject)
+        Assert.Equal("Numbers attached", attached.Body.Value.Trim())
+        Assert.Equal("ann@example.com", attached.To_)
     End Sub
 
     <Fact>
