@@ -48,8 +48,8 @@ Partial Public Class Node
                 body.Bag("BodySource") = If(args.Length > 0, args(0), EnumBodySource.BodySourceFrom_AUTO)
                 result = body
             Case "get_BodyFormat"
-                Dim hit = Array.FindIndex({"HTMLBody", "RTFBody", "Body"}, Function(b) TryCast([Get](b), Node)?.Text("Value") <> "")
-                result = If(hit < 0, EnumEncodedBodyFormat.BodyFormat_Unspecified, {EnumEncodedBodyFormat.BodyFormat_HTML, EnumEncodedBodyFormat.BodyFormat_RTF, EnumEncodedBodyFormat.BodyFormat_PlainText}(hit))
+                Dim body = {"HTMLBody", "RTFBody", "Body"}.FirstOrDefault(Function(b) TryCast([Get](b), Node)?.Text("Value") <> "")
+                result = If(body Is Nothing, EnumEncodedBodyFormat.BodyFormat_Unspecified, DirectCast(Run("get_" & body), Node).Get("BodyFormat"))
             Case "get_MAPIOBJECT" : result = If([Get]("MAPIOBJECT"), Me)
             Case "Send" : Send()
             Case "AbortSubmit"
