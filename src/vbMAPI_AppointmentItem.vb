@@ -102,7 +102,7 @@ Public Interface vbMAPI_AppointmentItem
 
 
     Property ConferenceServerAllowExternal() As Boolean
-    Property ConferenceServerPassword() As Boolean
+    Property ConferenceServerPassword() As String
 
 
     ''' <summary>

@@ -151,6 +151,8 @@ Public Class MailTests
         Assert.Equal(#2027-01-04 11:30#, meeting.End_)
         meeting.End_ = #2027-01-04 12:00#
         Assert.Equal(120, meeting.Duration)
+        meeting.ConferenceServerPassword = "Pa55"
+        Assert.Equal("Pa55", meeting.ConferenceServerPassword)
         meeting.RequiredAttendees = "alice@example.com; bob@elsewhere.org"
         meeting.Send()
         session.DeliverNow()
