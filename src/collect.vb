@@ -894,7 +894,7 @@ End Enum
 Friend Structure IDispatchVTable
     Public QueryInterface As IntPtr
     Public AddRef As IntPtr
-    Public ReleaseRef As IntPtr
+    Public Release As IntPtr
     Public GetTypeInfoCount As IntPtr
     Public GetTypeInfo As IntPtr
     Public GetIDsOfNames As IntPtr
