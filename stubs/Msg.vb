@@ -11,7 +11,7 @@ Partial Public Class Node
             Dim item As Node
             If args.Length > 1 AndAlso CBool(args(1)) Then
                 item = Make(GetType(IItem), Me)
-                item.Bag("MessageClass") = MessageClasses(0)
+                item.Bag("MessageClass") = MessageClasses(EnumMessageItemType.ItemType_MailItem)
                 item.Bag("CreationTime") = Now
             ElseIf Not IO.File.Exists(file) Then
                 Throw Fail(NotFound, $"no file {file}")
@@ -52,7 +52,7 @@ Partial Public Class Node
     Private Function ReadMsg(file As String) As Node
         Dim item = Make(GetType(IItem), Me)
         Using message As New MsgReader.Outlook.Storage.Message(file)
-            item.Bag("MessageClass") = MessageClasses(0)
+            item.Bag("MessageClass") = MessageClasses(EnumMessageItemType.ItemType_MailItem)
             item.Bag("Subject") = message.Subject
             item.Bag("SenderName") = message.Sender?.DisplayName
             item.Bag("SenderEmailAddress") = message.Sender?.Email

@@ -3,13 +3,18 @@
 ' not a real PST file.
 
 Partial Public Class Node
-    Private Shared ReadOnly DefaultFolders As (Name As String, Type As EnumDefaultFolderType, Item As Integer)() = {
-        ("Inbox", EnumDefaultFolderType.FolderType_Inbox, 0), ("Outbox", EnumDefaultFolderType.FolderType_Outbox, 0),
-        ("Sent Items", EnumDefaultFolderType.FolderType_SentItems, 0), ("Deleted Items", EnumDefaultFolderType.FolderType_DeletedItems, 0),
-        ("Drafts", EnumDefaultFolderType.FolderType_Drafts, 0), ("Calendar", EnumDefaultFolderType.FolderType_Calendar, 1),
-        ("Contacts", EnumDefaultFolderType.FolderType_Contacts, 2), ("Tasks", EnumDefaultFolderType.FolderType_Tasks, 3),
-        ("Notes", EnumDefaultFolderType.FolderType_Notes, 5), ("Journal", EnumDefaultFolderType.FolderType_Journal, 4),
-        ("Junk E-mail", EnumDefaultFolderType.FolderType_Junk, 0)}
+    Private Shared ReadOnly DefaultFolders As (Name As String, Type As EnumDefaultFolderType, Item As EnumMessageItemType)() = {
+        ("Inbox", EnumDefaultFolderType.FolderType_Inbox, EnumMessageItemType.ItemType_MailItem),
+        ("Outbox", EnumDefaultFolderType.FolderType_Outbox, EnumMessageItemType.ItemType_MailItem),
+        ("Sent Items", EnumDefaultFolderType.FolderType_SentItems, EnumMessageItemType.ItemType_MailItem),
+        ("Deleted Items", EnumDefaultFolderType.FolderType_DeletedItems, EnumMessageItemType.ItemType_MailItem),
+        ("Drafts", EnumDefaultFolderType.FolderType_Drafts, EnumMessageItemType.ItemType_MailItem),
+        ("Calendar", EnumDefaultFolderType.FolderType_Calendar, EnumMessageItemType.ItemType_AppointmentItem),
+        ("Contacts", EnumDefaultFolderType.FolderType_Contacts, EnumMessageItemType.ItemType_ContactItem),
+        ("Tasks", EnumDefaultFolderType.FolderType_Tasks, EnumMessageItemType.ItemType_TaskItem),
+        ("Notes", EnumDefaultFolderType.FolderType_Notes, EnumMessageItemType.ItemType_NoteItem),
+        ("Journal", EnumDefaultFolderType.FolderType_Journal, EnumMessageItemType.ItemType_JournalItem),
+        ("Junk E-mail", EnumDefaultFolderType.FolderType_Junk, EnumMessageItemType.ItemType_MailItem)}
     ''' <summary>Indexed by EnumMessageItemType.</summary>
     Private Shared ReadOnly MessageClasses As String() = {"IPM.Note", "IPM.Appointment", "IPM.Contact", "IPM.Task", "IPM.Activity", "IPM.StickyNote", "IPM.Post", "IPM.DistList"}
     Private Shared ReadOnly ContainerClasses As String() = {"IPF.Note", "IPF.Appointment", "IPF.Contact", "IPF.Task", "IPF.Journal", "IPF.StickyNote"}
@@ -115,13 +120,13 @@ Partial Public Class Node
         root.Bag("EntryID") = NewId()
         root.Bag("FolderKind") = EnumFolderKind.FolderKind_Root
         Dim top = root.Child("Folders").AddFolder("Top of Information Store")
-        top.Bag("ContainerClass") = ContainerClasses(0)
-        top.Bag("DefaultMessageClass") = MessageClasses(0)
+        top.Bag("ContainerClass") = ContainerClasses(EnumMessageItemType.ItemType_MailItem)
+        top.Bag("DefaultMessageClass") = MessageClasses(EnumMessageItemType.ItemType_MailItem)
         For Each f In DefaultFolders
             Dim folder = top.Child("Folders").AddFolder(f.Name)
             folder.Bag("FolderType") = f.Type
             folder.Bag("ContainerClass") = ContainerClasses(f.Item)
-            folder.Bag("DefaultItemType") = CType(f.Item, EnumMessageItemType)
+            folder.Bag("DefaultItemType") = f.Item
             folder.Bag("DefaultMessageClass") = MessageClasses(f.Item)
         Next
         Return store
